@@ -1,0 +1,175 @@
+Imports System.Collections.ObjectModel
+Imports System.IO
+Imports nCryption
+
+Public Class frmMain
+    Private WithEvents objCrypt As New Encryption
+    Public m_strPath As String = ""
+    Public m_strExt As String = ""
+
+    Public Sub New()
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+
+
+        Try
+
+            Dim sCommands As ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
+
+            ProgressBar1.Maximum = 100
+
+            If sCommands.Count = 1 Then
+
+                ComboBox1.Items.Add("Keep File")
+                ComboBox1.Items.Add("Delete File")
+                ComboBox1.Items.Add("Wipe File")
+                ComboBox1.SelectedIndex = 0
+
+                m_strPath = sCommands(0)
+                lblFile.Text = Path.GetFileName(m_strPath)
+                btnGo.Text = "nCrypt"
+                Me.Text = "nCrypt"
+
+            Else
+
+                MsgBox("Incorrect number of arguments", MsgBoxStyle.Critical, "nCryptd Error")
+                End
+
+            End If
+
+        Catch ex As Exception
+
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+
+        End Try
+
+    End Sub
+
+    Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
+
+        objCrypt = Nothing
+
+        End
+
+    End Sub
+
+    ''' <summary>
+    ''' Every path through here ends the application, so one click handles one run.
+    ''' </summary>
+    Private Sub btnGo_Click(sender As System.Object, e As System.EventArgs) Handles btnGo.Click
+
+        m_strExt = Path.GetExtension(m_strPath)
+
+        ' GetExtension keeps the leading dot, so ".txt" gives 4 and is handled as a file; a path
+        ' with a shorter or no extension is treated as a folder.
+        If m_strExt.Length > 3 Then
+            If File.Exists(m_strPath) = True Then
+
+                If txtConfirm.Text = txtPassword.Text And txtPassword.Text.Length > 0 Then
+
+                    ' The encrypted copy is written beside the original with ".wnkl" appended.
+                    objCrypt.CryptFile(m_strPath, m_strPath & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt)
+
+                    ' Indexes follow the order the items were added in New: 0 keep, 1 delete, 2
+                    ' wipe.
+                    Select Case ComboBox1.SelectedIndex
+
+                        Case 1
+                            Try
+                                File.Delete(m_strPath)
+                            Catch ex As Exception
+
+                            End Try
+
+                        Case 2
+                            Try
+                                ' If Wipe throws, the delete is skipped and the error is dropped,
+                                ' so the original stays.
+                                objCrypt.Wipe(m_strPath, 35)
+                                File.Delete(m_strPath)
+
+                            Catch ex As Exception
+
+                            End Try
+
+                        Case Else
+                    End Select
+                End If
+
+                If txtConfirm.Text <> txtPassword.Text Then
+
+                    MsgBox("Password and Confirm Password must be the same", MsgBoxStyle.Exclamation)
+
+                End If
+
+            Else
+
+                MsgBox("File does not exist")
+
+            End If
+        Else
+
+            If Directory.Exists(m_strPath) = True Then
+                Dim sFiles() As String = Directory.GetFiles(m_strPath)
+
+
+                If txtConfirm.Text = txtPassword.Text And txtPassword.Text.Length > 0 Then
+
+                    ' GetFiles lists only the top folder; an empty folder gives UBound -1 and no
+                    ' passes.
+                    For i = 0 To UBound(sFiles)
+                        lblFile.Text = Path.GetFileName(sFiles(i))
+                        m_strExt = Path.GetExtension(sFiles(i))
+                        ' Files whose extension has fewer than three letters, or none, are left
+                        ' unencrypted.
+                        If m_strExt.Length > 3 Then
+                            objCrypt.CryptFile(sFiles(i), sFiles(i) & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt)
+
+                            Select Case ComboBox1.SelectedIndex
+                                Case 1
+                                    Try
+                                        File.Delete(sFiles(i))
+                                    Catch ex As Exception
+
+                                    End Try
+
+                                Case 2
+                                    Try
+                                        objCrypt.Wipe(sFiles(i), 35)
+                                        File.Delete(sFiles(i))
+
+                                    Catch ex As Exception
+
+                                    End Try
+
+                            End Select
+                        End If
+                    Next
+                Else
+
+                    MsgBox("Password and Confirm Password must be the same", MsgBoxStyle.Exclamation)
+                End If
+            Else
+
+                MsgBox("Directory does not exist")
+
+            End If
+        End If
+
+        End
+
+    End Sub
+
+    Private Sub objCrypt_Progress(iPercet As Integer) Handles objCrypt.Progress
+
+        Application.DoEvents()
+        ' Maximum is 100, so a value outside 0 to 100 makes this assignment throw.
+        ProgressBar1.Value = iPercet
+        Application.DoEvents()
+
+
+    End Sub
+End Class
