@@ -244,8 +244,8 @@ Public Class Encryption
                         End If
 
                         sb.Append(b.ToString)
-                        RaiseEvent Progress((currentPass / intPasses) * 100)
                     Next b
+                    RaiseEvent Progress((currentPass / intPasses) * 100)
 
                     oStream = New IO.StreamWriter(sFile)
                     oStream.WriteLine(sb.ToString)
