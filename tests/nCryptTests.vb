@@ -1,0 +1,46 @@
+Imports System.IO
+Imports nCryption
+Imports Xunit
+
+Public Class nCryptTests
+    Private Const Exe As String = "nCryptdWinPlug.exe"
+
+    <Fact>
+    Public Sub EncryptsAFileAndDeletesTheOriginal()
+        Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
+        Dim original(5000) As Byte
+        Call New Random(3).NextBytes(original)
+        File.WriteAllBytes(sFile, original)
+
+        ' Focus starts in Password; Tab three times from Confirm reaches the Original File list.
+        Run(Exe, "nCrypt", sFile, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Tab Tab Tab Down Return")
+
+        Assert.False(File.Exists(sFile))
+        Call New Encryption().CryptFile(sFile & ".wnkl", sFile, "Pass1", Encryption.CryptoAction.ActionDecrypt)
+        Assert.Equal(original, File.ReadAllBytes(sFile))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptsOnlyTheFolderFilesWithALongerExtension()
+        Dim sFolder As String = NewFolder()
+        For Each sName As String In {"notes.txt", "short.md", "bare"}
+            File.WriteAllText(Path.Combine(sFolder, sName), "text of " & sName)
+        Next
+
+        Run(Exe, "nCrypt", sFolder, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Return")
+
+        Assert.Equal({"bare", "notes.txt", "notes.txt.wnkl", "short.md"}, Directory.GetFiles(sFolder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal))
+        Assert.Equal("text of notes.txt", File.ReadAllText(Path.Combine(sFolder, "notes.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub DifferingPasswordsWriteNothing()
+        Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
+        File.WriteAllText(sFile, "kept as it is")
+
+        Run(Exe, "nCrypt", sFile, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass2", "key Return", CloseMessageBox(Exe))
+
+        Assert.False(File.Exists(sFile & ".wnkl"))
+        Assert.Equal("kept as it is", File.ReadAllText(sFile))
+    End Sub
+End Class
