@@ -28,8 +28,11 @@ Public Class EncryptionTests
         objCrypt.CryptFile(sCrypt, sPlain & ".back", "secret", Encryption.CryptoAction.ActionDecrypt)
         Assert.Equal(original, File.ReadAllBytes(sPlain & ".back"))
 
-        objCrypt.CryptFile(sCrypt, sPlain & ".wrong", "other", Encryption.CryptoAction.ActionDecrypt)
-        ' With another password the padding check fails and the output is left unfinished.
+        Dim sError As String = Nothing
+        AddHandler objCrypt.Err, Sub(s) sError = s
+        ' With another password the padding check fails, is reported, and the output is left unfinished.
+        Assert.False(objCrypt.CryptFile(sCrypt, sPlain & ".wrong", "other", Encryption.CryptoAction.ActionDecrypt))
+        Assert.NotNull(sError)
         Assert.NotEqual(original.Length, New FileInfo(sPlain & ".wrong").Length)
     End Sub
 

@@ -14,16 +14,19 @@ Public Class dCryptTests
     End Function
 
     <Fact>
-    Public Sub DecryptsAFileAndDeletesTheWnkl()
+    Public Sub DecryptsAFileAndDeletesTheWnklOnlyWithItsPassword()
         Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
-        Dim sWnkl As String = Encrypted(sFile, "the original text")
+        Dim sText As String = New String("x"c, 2000000)
+        Dim sWnkl As String = Encrypted(sFile, sText)
 
         ' Focus starts in Password; Tab three times reaches the Original File list, and Shift+Tab
         ' from there the dCrypt button.
-        Run(Exe, "dCrypt", sWnkl, "type --delay 30 Pass1", "key Tab Tab Tab Down shift+Tab Return")
+        Run(Exe, "dCrypt", sWnkl, "type --delay 30 Wrong", "key Tab Tab Tab Down shift+Tab Return", CloseMessageBox(Exe))
+        Assert.True(File.Exists(sWnkl))
 
+        Run(Exe, "dCrypt", sWnkl, "type --delay 30 Pass1", "key Tab Tab Tab Down shift+Tab Return")
         Assert.False(File.Exists(sWnkl))
-        Assert.Equal("the original text", File.ReadAllText(sFile))
+        Assert.Equal(sText, File.ReadAllText(sFile))
     End Sub
 
     <Fact>

@@ -43,4 +43,27 @@ Public Class nCryptTests
         Assert.False(File.Exists(sFile & ".wnkl"))
         Assert.Equal("kept as it is", File.ReadAllText(sFile))
     End Sub
+
+    <Fact>
+    Public Sub KeepsAndReportsAnOriginalThatCouldNotBeEncryptedOrDeleted()
+        Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
+        File.WriteAllText(sFile, "kept as it is")
+        Dim steps() As String = {"type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Tab Tab Tab Down Return", CloseMessageBox(Exe)}
+
+        ' A folder in the way of the .wnkl.
+        Directory.CreateDirectory(sFile & ".wnkl")
+        Run(Exe, "nCrypt", sFile, steps)
+        Assert.Equal("kept as it is", File.ReadAllText(sFile))
+
+        ' An original that even root may not delete.
+        Directory.Delete(sFile & ".wnkl")
+        Process.Start("chattr", "+i " & sFile).WaitForExit()
+        Try
+            Run(Exe, "nCrypt", sFile, steps)
+        Finally
+            Process.Start("chattr", "-i " & sFile).WaitForExit()
+        End Try
+        Assert.Equal("kept as it is", File.ReadAllText(sFile))
+        Assert.True(File.Exists(sFile & ".wnkl"))
+    End Sub
 End Class

@@ -37,26 +37,27 @@ Public Class frmMain
                     ' Strips the five characters of ".wnkl" to get the output name, e.g.
                     ' "C:\a\report.txt.wnkl" becomes "C:\a\report.txt".
                     Dim strBuild As String = m_strPath.Substring(0, m_strPath.Length - 5)
-                    objCrypt.CryptFile(m_strPath, strBuild, txtPassword.Text, nCryption.Encryption.CryptoAction.ActionDecrypt)
-                    Select Case ComboBox1.SelectedIndex
-                        Case 1 'delete
-                            Try
-                                File.Delete(m_strPath)
-                            Catch ex As Exception
+                    ' The .wnkl is touched only when it was decrypted.
+                    If objCrypt.CryptFile(m_strPath, strBuild, txtPassword.Text, nCryption.Encryption.CryptoAction.ActionDecrypt) Then
+                        Select Case ComboBox1.SelectedIndex
+                            Case 1 'delete
+                                Try
+                                    File.Delete(m_strPath)
+                                Catch ex As Exception
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                End Try
 
-                            End Try
+                            Case 2 'wipe
+                                Try
+                                    ' Wipe shows its own errors through Err, and the .wnkl is
+                                    ' deleted only once it is wiped.
+                                    If objCrypt.Wipe(m_strPath, 35) Then File.Delete(m_strPath)
+                                Catch ex As Exception
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                End Try
 
-                        Case 2 'wipe
-                            Try
-                                ' Delete runs only if Wipe did not throw, since both share one
-                                ' Try; failures are silently ignored.
-                                objCrypt.Wipe(m_strPath, 35)
-                                File.Delete(m_strPath)
-                            Catch ex As Exception
-
-                            End Try
-
-                    End Select
+                        End Select
+                    End If
 
                 Else
                     MsgBox("Incorrect File Type")
@@ -78,25 +79,24 @@ Public Class frmMain
                             ' output is never overwritten in folder mode.
                             If Not File.Exists(strBuild) Then
                                 lblFile.Text = Path.GetFileName(strFiles(i))
-                                objCrypt.CryptFile(strFiles(i), strBuild, txtPassword.Text, nCryption.Encryption.CryptoAction.ActionDecrypt)
+                                If objCrypt.CryptFile(strFiles(i), strBuild, txtPassword.Text, nCryption.Encryption.CryptoAction.ActionDecrypt) Then
+                                    Select Case ComboBox1.SelectedIndex
+                                        Case 1 'delete
+                                            Try
+                                                File.Delete(strFiles(i))
+                                            Catch ex As Exception
+                                                MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                            End Try
 
-                                Select Case ComboBox1.SelectedIndex
-                                    Case 1 'delete
-                                        Try
-                                            File.Delete(strFiles(i))
-                                        Catch ex As Exception
+                                        Case 2 'wipe
+                                            Try
+                                                If objCrypt.Wipe(strFiles(i), 35) Then File.Delete(strFiles(i))
+                                            Catch ex As Exception
+                                                MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                            End Try
 
-                                        End Try
-
-                                    Case 2 'wipe
-                                        Try
-                                            objCrypt.Wipe(strFiles(i), 35)
-                                            File.Delete(strFiles(i))
-                                        Catch ex As Exception
-
-                                        End Try
-
-                                End Select
+                                    End Select
+                                End If
 
                             End If
                         End If
@@ -108,6 +108,10 @@ Public Class frmMain
             End If
         End If
         End
+    End Sub
+
+    Private Sub objCrypt_Err(sError As String) Handles objCrypt.Err
+        MsgBox(sError, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub objCrypt_Progress(iPercet As Integer) Handles objCrypt.Progress

@@ -70,33 +70,34 @@ Public Class frmMain
 
                 If txtConfirm.Text = txtPassword.Text And txtPassword.Text.Length > 0 Then
 
-                    ' The encrypted copy is written beside the original with ".wnkl" appended.
-                    objCrypt.CryptFile(m_strPath, m_strPath & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt)
+                    ' The encrypted copy is written beside the original with ".wnkl" appended;
+                    ' the original is touched only when that worked.
+                    If objCrypt.CryptFile(m_strPath, m_strPath & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt) Then
 
-                    ' Indexes follow the order the items were added in New: 0 keep, 1 delete, 2
-                    ' wipe.
-                    Select Case ComboBox1.SelectedIndex
+                        ' Indexes follow the order the items were added in New: 0 keep, 1 delete, 2
+                        ' wipe.
+                        Select Case ComboBox1.SelectedIndex
 
-                        Case 1
-                            Try
-                                File.Delete(m_strPath)
-                            Catch ex As Exception
+                            Case 1
+                                Try
+                                    File.Delete(m_strPath)
+                                Catch ex As Exception
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                End Try
 
-                            End Try
+                            Case 2
+                                Try
+                                    ' Wipe shows its own errors through Err, and the original is
+                                    ' deleted only once it is wiped.
+                                    If objCrypt.Wipe(m_strPath, 35) Then File.Delete(m_strPath)
 
-                        Case 2
-                            Try
-                                ' If Wipe throws, the delete is skipped and the error is dropped,
-                                ' so the original stays.
-                                objCrypt.Wipe(m_strPath, 35)
-                                File.Delete(m_strPath)
+                                Catch ex As Exception
+                                    MsgBox(ex.Message, MsgBoxStyle.Critical)
+                                End Try
 
-                            Catch ex As Exception
-
-                            End Try
-
-                        Case Else
-                    End Select
+                            Case Else
+                        End Select
+                    End If
                 End If
 
                 If txtConfirm.Text <> txtPassword.Text Then
@@ -124,25 +125,23 @@ Public Class frmMain
                         lblFile.Text = Path.GetFileName(sFiles(i))
                         m_strExt = Path.GetExtension(sFiles(i))
                         ' Files whose extension has fewer than three letters, or none, are left
-                        ' unencrypted.
-                        If m_strExt.Length > 3 Then
-                            objCrypt.CryptFile(sFiles(i), sFiles(i) & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt)
+                        ' unencrypted; the others are touched only when they were encrypted.
+                        If m_strExt.Length > 3 AndAlso objCrypt.CryptFile(sFiles(i), sFiles(i) & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt) Then
 
                             Select Case ComboBox1.SelectedIndex
                                 Case 1
                                     Try
                                         File.Delete(sFiles(i))
                                     Catch ex As Exception
-
+                                        MsgBox(ex.Message, MsgBoxStyle.Critical)
                                     End Try
 
                                 Case 2
                                     Try
-                                        objCrypt.Wipe(sFiles(i), 35)
-                                        File.Delete(sFiles(i))
+                                        If objCrypt.Wipe(sFiles(i), 35) Then File.Delete(sFiles(i))
 
                                     Catch ex As Exception
-
+                                        MsgBox(ex.Message, MsgBoxStyle.Critical)
                                     End Try
 
                             End Select
@@ -160,6 +159,12 @@ Public Class frmMain
         End If
 
         End
+
+    End Sub
+
+    Private Sub objCrypt_Err(sError As String) Handles objCrypt.Err
+
+        MsgBox(sError, MsgBoxStyle.Critical)
 
     End Sub
 

@@ -58,7 +58,7 @@ Public Class Encryption
 
         Return bytIV 'Return the IV bytearray of 128 bit
     End Function
-    Public Sub CryptFile(sInputFile As String, sOutputFile As String, sPassword As String, Direction As CryptoAction)
+    Public Function CryptFile(sInputFile As String, sOutputFile As String, sPassword As String, Direction As CryptoAction) As Boolean
         Try
             fsInput = New System.IO.FileStream(sInputFile, FileMode.Open, FileAccess.Read)
             fsOutput = New System.IO.FileStream(sOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
@@ -91,9 +91,13 @@ Public Class Encryption
             fsInput.Close()
             fsOutput.Close()
         Catch ex As Exception
-            Dim sErrMessage As String = ex.Message
+            If fsInput IsNot Nothing Then fsInput.Close()
+            If fsOutput IsNot Nothing Then fsOutput.Close()
+            RaiseEvent Err("Error: " & ex.Message)
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
     Public Function AES_Encrypt_String(input As String, pass As String) As String
         Dim AES As New RijndaelManaged 'call the AES function and set the boject
         Dim Hash_AES As New MD5CryptoServiceProvider 'set the Hashing system
