@@ -20,11 +20,11 @@ Public Class dCryptTests
         Dim sWnkl As String = Encrypted(sFile, sText)
 
         ' Focus starts in Password; Tab three times reaches the Original File list, and Shift+Tab
-        ' from there the dCrypt button.
+        ' from there the dCrypt button, pressed again with Space while the file is decrypted.
         Run(Exe, "dCrypt", sWnkl, "type --delay 30 Wrong", "key Tab Tab Tab Down shift+Tab Return", CloseMessageBox(Exe))
         Assert.True(File.Exists(sWnkl))
 
-        Run(Exe, "dCrypt", sWnkl, "type --delay 30 Pass1", "key Tab Tab Tab Down shift+Tab Return")
+        Run(Exe, "dCrypt", sWnkl, "type --delay 30 Pass1", "key Tab Tab Tab Down shift+Tab Return space")
         Assert.False(File.Exists(sWnkl))
         Assert.Equal(sText, File.ReadAllText(sFile))
     End Sub

@@ -8,12 +8,13 @@ Public Class nCryptTests
     <Fact>
     Public Sub EncryptsAFileAndDeletesTheOriginal()
         Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
-        Dim original(5000) As Byte
+        Dim original(2000000) As Byte
         Call New Random(3).NextBytes(original)
         File.WriteAllBytes(sFile, original)
 
-        ' Focus starts in Password; Tab three times from Confirm reaches the Original File list.
-        Run(Exe, "nCrypt", sFile, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Tab Tab Tab Down Return")
+        ' Focus starts in Password; Tab three times from Confirm reaches the Original File list,
+        ' and Shift+Tab from there the nCrypt button, pressed again while the file is encrypted.
+        Run(Exe, "nCrypt", sFile, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Tab Tab Tab Down shift+Tab space space Escape")
 
         Assert.False(File.Exists(sFile))
         Call New Encryption().CryptFile(sFile & ".wnkl", sFile, "Pass1", Encryption.CryptoAction.ActionDecrypt)

@@ -23,11 +23,18 @@ Public Class frmMain
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
+        ' Mono still hands a disabled button its keys.
+        If Not btnCancel.Enabled Then Exit Sub
         objCrypt = Nothing
         End
     End Sub
 
     Private Sub btnGo_Click(sender As Object, e As EventArgs) Handles btnGo.Click
+        ' Progress lets clicks through while the files are processed, and Mono still hands a disabled
+        ' button its keys, so neither button acts again once a run has started.
+        If Not btnGo.Enabled Then Exit Sub
+        btnGo.Enabled = False
+        btnCancel.Enabled = False
         m_strExt = Path.GetExtension(m_strPath)
         ' A path whose extension has three characters or fewer, or none, is handled as a folder;
         ' longer ones as a single file.

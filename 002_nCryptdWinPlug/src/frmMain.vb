@@ -50,6 +50,8 @@ Public Class frmMain
 
     Private Sub btnCancel_Click(sender As System.Object, e As System.EventArgs) Handles btnCancel.Click
 
+        ' Mono still hands a disabled button its keys (and Escape to the CancelButton).
+        If Not btnCancel.Enabled Then Exit Sub
         objCrypt = Nothing
 
         End
@@ -60,6 +62,12 @@ Public Class frmMain
     ''' Every path through here ends the application, so one click handles one run.
     ''' </summary>
     Private Sub btnGo_Click(sender As System.Object, e As System.EventArgs) Handles btnGo.Click
+
+        ' Progress lets clicks through while the files are processed, and Mono still hands a disabled
+        ' button its keys, so neither button acts again once a run has started.
+        If Not btnGo.Enabled Then Exit Sub
+        btnGo.Enabled = False
+        btnCancel.Enabled = False
 
         m_strExt = Path.GetExtension(m_strPath)
 
