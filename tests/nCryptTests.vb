@@ -7,7 +7,7 @@ Public Class nCryptTests
 
     <Fact>
     Public Sub EncryptsAFileAndDeletesTheOriginal()
-        Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
+        Dim sFile As String = Path.Combine(NewFolder(), "report.md")
         Dim original(2000000) As Byte
         Call New Random(3).NextBytes(original)
         File.WriteAllBytes(sFile, original)
@@ -22,15 +22,15 @@ Public Class nCryptTests
     End Sub
 
     <Fact>
-    Public Sub EncryptsOnlyTheFolderFilesWithALongerExtension()
-        Dim sFolder As String = NewFolder()
+    Public Sub EncryptsEveryFileOfAFolderNamedWithADot()
+        Dim sFolder As String = Directory.CreateDirectory(Path.Combine(NewFolder(), "backup.2024")).FullName
         For Each sName As String In {"notes.txt", "short.md", "bare"}
             File.WriteAllText(Path.Combine(sFolder, sName), "text of " & sName)
         Next
 
         Run(Exe, "nCrypt", sFolder, "type --delay 30 Pass1", "key Tab", "type --delay 30 Pass1", "key Return")
 
-        Assert.Equal({"bare", "notes.txt", "notes.txt.wnkl", "short.md"}, Directory.GetFiles(sFolder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal))
+        Assert.Equal({"bare", "bare.wnkl", "notes.txt", "notes.txt.wnkl", "short.md", "short.md.wnkl"}, Directory.GetFiles(sFolder).Select(AddressOf Path.GetFileName).OrderBy(Function(s) s, StringComparer.Ordinal))
         Assert.Equal("text of notes.txt", File.ReadAllText(Path.Combine(sFolder, "notes.txt")))
     End Sub
 

@@ -36,9 +36,9 @@ Public Class frmMain
         btnGo.Enabled = False
         btnCancel.Enabled = False
         m_strExt = Path.GetExtension(m_strPath)
-        ' A path whose extension has three characters or fewer, or none, is handled as a folder;
-        ' longer ones as a single file.
-        If m_strExt.Length > 3 Then
+        ' An existing file or folder is handled as what it is. A path that is neither is taken for a
+        ' single file when its extension has more than three characters, else for a folder.
+        If File.Exists(m_strPath) Or (m_strExt.Length > 3 And Not Directory.Exists(m_strPath)) Then
             If File.Exists(m_strPath) Then
                 If m_strExt = ".wnkl" Then
                     ' Strips the five characters of ".wnkl" to get the output name, e.g.

@@ -71,9 +71,9 @@ Public Class frmMain
 
         m_strExt = Path.GetExtension(m_strPath)
 
-        ' GetExtension keeps the leading dot, so ".txt" gives 4 and is handled as a file; a path
-        ' with a shorter or no extension is treated as a folder.
-        If m_strExt.Length > 3 Then
+        ' An existing file or folder is handled as what it is. A path that is neither is taken for
+        ' a file when its extension, dot included, is longer than three characters, else a folder.
+        If File.Exists(m_strPath) Or (m_strExt.Length > 3 And Not Directory.Exists(m_strPath)) Then
             If File.Exists(m_strPath) = True Then
 
                 If txtConfirm.Text = txtPassword.Text And txtPassword.Text.Length > 0 Then
@@ -132,9 +132,9 @@ Public Class frmMain
                     For i = 0 To UBound(sFiles)
                         lblFile.Text = Path.GetFileName(sFiles(i))
                         m_strExt = Path.GetExtension(sFiles(i))
-                        ' Files whose extension has fewer than three letters, or none, are left
-                        ' unencrypted; the others are touched only when they were encrypted.
-                        If m_strExt.Length > 3 AndAlso objCrypt.CryptFile(sFiles(i), sFiles(i) & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt) Then
+                        ' Every file is encrypted, whatever its extension, and touched only when
+                        ' that worked.
+                        If objCrypt.CryptFile(sFiles(i), sFiles(i) & ".wnkl", txtPassword.Text, Encryption.CryptoAction.ActionEncrypt) Then
 
                             Select Case ComboBox1.SelectedIndex
                                 Case 1
