@@ -106,9 +106,8 @@ Public Class frmMain
                             Case Else
                         End Select
                     End If
-                End If
 
-                If txtConfirm.Text <> txtPassword.Text Then
+                Else
 
                     MsgBox("Password and Confirm Password must be the same", MsgBoxStyle.Exclamation)
 
