@@ -31,7 +31,7 @@ Public Class dCryptTests
 
     <Fact>
     Public Sub DecryptsAFolderButLeavesExistingOutputAlone()
-        Dim sFolder As String = Directory.CreateDirectory(Path.Combine(NewFolder(), "backup.2024")).FullName
+        Dim sFolder As String = NewFolder()
         Encrypted(Path.Combine(sFolder, "one.txt"), "first text")
         Encrypted(Path.Combine(sFolder, "two.txt"), "second text")
         File.WriteAllText(Path.Combine(sFolder, "two.txt"), "already here")

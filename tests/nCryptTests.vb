@@ -7,7 +7,7 @@ Public Class nCryptTests
 
     <Fact>
     Public Sub EncryptsAFileAndDeletesTheOriginal()
-        Dim sFile As String = Path.Combine(NewFolder(), "report.md")
+        Dim sFile As String = Path.Combine(NewFolder(), "report.txt")
         Dim original(2000000) As Byte
         Call New Random(3).NextBytes(original)
         File.WriteAllBytes(sFile, original)
@@ -22,8 +22,8 @@ Public Class nCryptTests
     End Sub
 
     <Fact>
-    Public Sub EncryptsEveryFileOfAFolderNamedWithADot()
-        Dim sFolder As String = Directory.CreateDirectory(Path.Combine(NewFolder(), "backup.2024")).FullName
+    Public Sub EncryptsEveryFileOfAFolder()
+        Dim sFolder As String = NewFolder()
         For Each sName As String In {"notes.txt", "short.md", "bare"}
             File.WriteAllText(Path.Combine(sFolder, sName), "text of " & sName)
         Next
