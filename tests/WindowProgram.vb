@@ -25,7 +25,7 @@ Public Module WindowProgram
         Dim sExePath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sExe)
         Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & sExePath & """ """ & sPath & """") With {.UseShellExecute = False})
             Try
-                Xdotool("search --sync --maxdepth 1 --name ""^" & sTitle & "$"" windowfocus --sync")
+                Xdotool("search --sync --onlyvisible --maxdepth 1 --name ""^" & sTitle & "$"" windowfocus --sync")
                 For Each sStep As String In steps
                     Xdotool(sStep)
                 Next
@@ -38,7 +38,7 @@ Public Module WindowProgram
 
     ''' <summary>The step that waits for the program's message box (titled with its name) and presses Return.</summary>
     Public Function CloseMessageBox(sExe As String) As String
-        Return "search --sync --maxdepth 1 --name ""^" & Path.GetFileNameWithoutExtension(sExe) & "$"" windowfocus --sync key Return"
+        Return "search --sync --onlyvisible --maxdepth 1 --name ""^" & Path.GetFileNameWithoutExtension(sExe) & "$"" windowfocus --sync key Return"
     End Function
 
     Private Sub Xdotool(sArgs As String)
