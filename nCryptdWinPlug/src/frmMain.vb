@@ -175,11 +175,11 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub objCrypt_Progress(iPercet As Integer) Handles objCrypt.Progress
+    Private Sub objCrypt_Progress(iPercent As Integer) Handles objCrypt.Progress
 
         Application.DoEvents()
         ' Maximum is 100, so a value outside 0 to 100 makes this assignment throw.
-        ProgressBar1.Value = iPercet
+        ProgressBar1.Value = iPercent
         Application.DoEvents()
 
 

@@ -9,7 +9,7 @@ Public Class Encryption
         ActionDecrypt = 2
     End Enum
 
-    Public Event Progress(iPercet As Integer)
+    Public Event Progress(iPercent As Integer)
     Public Event Err(sError As String)
 
     Private strFileToEncrypt As String

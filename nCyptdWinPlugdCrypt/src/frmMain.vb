@@ -121,11 +121,11 @@ Public Class frmMain
         MsgBox(sError, MsgBoxStyle.Critical)
     End Sub
 
-    Private Sub objCrypt_Progress(iPercet As Integer) Handles objCrypt.Progress
+    Private Sub objCrypt_Progress(iPercent As Integer) Handles objCrypt.Progress
         ' Decryption runs on the UI thread, so DoEvents lets the bar repaint; values outside 0 to
         ' 100 would throw.
         Application.DoEvents()
-        ProgressBar1.Value = iPercet
+        ProgressBar1.Value = iPercent
         Application.DoEvents()
     End Sub
 End Class
