@@ -110,9 +110,9 @@ Public Class Encryption
             Array.Copy(temp, 0, hash, 15, 16)
             AES.Key = hash
             AES.Mode = CipherMode.ECB
-            Dim DESEncrypter As ICryptoTransform = AES.CreateEncryptor '.NET provides us with inbuilt encrypter 
+            Dim AESEncrypter As ICryptoTransform = AES.CreateEncryptor '.NET provides us with inbuilt encrypter 
             Dim Buffer As Byte() = ASCIIEncoding.ASCII.GetBytes(input) 'get the byte code of the string 
-            encrypted = Convert.ToBase64String(DESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length)) 'encrypt the string 
+            encrypted = Convert.ToBase64String(AESEncrypter.TransformFinalBlock(Buffer, 0, Buffer.Length)) 'encrypt the string 
             Return encrypted
         Catch ex As Exception
 
@@ -131,9 +131,9 @@ Public Class Encryption
             Array.Copy(temp, 0, hash, 15, 16)
             AES.Key = hash
             AES.Mode = CipherMode.ECB
-            Dim DESDecrypter As ICryptoTransform = AES.CreateDecryptor '.NET provides us with inbuilt decrypter
+            Dim AESDecrypter As ICryptoTransform = AES.CreateDecryptor '.NET provides us with inbuilt decrypter
             Dim Buffer As Byte() = Convert.FromBase64String(input)
-            decrypted = ASCIIEncoding.ASCII.GetString(DESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
+            decrypted = ASCIIEncoding.ASCII.GetString(AESDecrypter.TransformFinalBlock(Buffer, 0, Buffer.Length))
             Return decrypted
         Catch ex As Exception
 
