@@ -4,7 +4,7 @@ Public Class frmMain
     Public m_strPath As String = ""
     Public m_strExt As String = ""
     Private WithEvents objCrypt As New nCryption.Encryption
-    Private Sub frmDcrypt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ProgressBar1.Maximum = 100
         ' Indexes follow the designer list: 0 Keep, 1 Delete, 2 Wipe.
         ComboBox1.SelectedIndex = 0
