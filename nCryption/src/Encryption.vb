@@ -83,7 +83,7 @@ Public Class Encryption
             While lngBytesProcessed < lngFileLength
                 intBytesInCurrentBlock = fsInput.Read(bytBuffer, 0, 4096)
                 csCryptoStream.Write(bytBuffer, 0, intBytesInCurrentBlock)
-                lngBytesProcessed = lngBytesProcessed + CLng(intBytesInCurrentBlock)
+                lngBytesProcessed = lngBytesProcessed + intBytesInCurrentBlock
                 RaiseEvent Progress(CInt(lngBytesProcessed / lngFileLength * 100))
             End While
 
@@ -227,14 +227,12 @@ Public Class Encryption
         If My.Computer.FileSystem.FileExists(sFile) = True Then
             Dim currentPass As Integer = 0
             Try
-                Dim i As Long = 0
                 Do Until currentPass = intPasses
                     currentPass += 1
 
                     Dim oStream As IO.StreamWriter
                     Dim bytes() As Byte
                     bytes = IO.File.ReadAllBytes(sFile)
-                    Dim total As Long = UBound(bytes) * intPasses
                     Dim b As Byte
                     Dim flipflop As Integer = 0
                     Dim sb As New StringBuilder
