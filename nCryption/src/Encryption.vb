@@ -143,7 +143,7 @@ Public Class Encryption
     Private lbtVector As Byte() = New Byte(7) _
 {&HF0, &H3, &H2D, &H1D, &H0, &H4C, &HAD, &H3B}
 
-    Public Function Decrypt(ByVal sQueryString As String, ByVal lscryptoKey As String) As String
+    Public Function Decrypt(ByVal sInputVal As String, ByVal lscryptoKey As String) As String
 
         Dim ldesProvider As New TripleDESCryptoServiceProvider
         Dim lMD5CryptoProvider As New MD5CryptoServiceProvider
@@ -151,7 +151,7 @@ Public Class Encryption
 
 
         Try
-            lbtDataBuffer = Convert.FromBase64String(sQueryString)
+            lbtDataBuffer = Convert.FromBase64String(sInputVal)
 
             ldesProvider.Key = lMD5CryptoProvider.ComputeHash( _
                        Encoding.ASCII.GetBytes(lscryptoKey))
